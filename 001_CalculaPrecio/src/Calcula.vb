@@ -1,9 +1,7 @@
 Imports System.Management
 Imports System.Configuration
-Imports System.Data.OleDb
 
 Public Class Calcula
-    Dim MiConexion As New OleDbConnection("")
     Dim Tabla As DataTable = GetTable() 'Archivo de Precios
     Dim TablaPropia As DataTable = GetTable() 'Insumos Propios
     Dim TablaGeneral As DataTable = GetTable() 'Todos los datos mas un record con espacios
