@@ -38,7 +38,7 @@ case "${1:-}" in
     exe=CalculaPrecio.exe
     [ "$1" = lanzador ] && exe=Lanzador.exe
     shift
-    [ -f programa/Lanzador.exe ] || construir
+    construir
     iniciar_servicio programa
     cd programa
     ventana mono "$exe" "$@" ;;

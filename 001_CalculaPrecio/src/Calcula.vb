@@ -498,7 +498,7 @@ Public Class Calcula
     End Sub
 
     Private Sub dtgProductos_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtgProductos.CellDoubleClick
-        If e.ColumnIndex > 0 And IsNumeric(dtgProductos.CurrentRow.Cells(1).Value) Then
+        If e.ColumnIndex > 0 And IsNumeric(dtgProductos.CurrentRow.Cells(1).Value.ToString.Replace("/", "")) Then
             ModificoProducto(dtgProductos.CurrentRow.Cells(1).Value, dtgProductos.CurrentRow.Cells(2).Value, dtgProductos.CurrentRow.Cells(4).Value)
         End If
     End Sub
@@ -715,7 +715,7 @@ Public Class Calcula
             For Each ftp As DataRow In TablaParcial.Rows
                 If ftp(0).ToString = Cod Then
                     ftp(1) = Descr
-                    ftp(4) = Prec / 1000
+                    ftp(5) = Prec / 1000
                     Exit For
                 End If
             Next
@@ -926,7 +926,7 @@ Public Class Calcula
     End Sub
 
     Private Sub btnAyuda_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAyuda.Click
-        If My.Computer.FileSystem.FileExists("AyudaCalculaPrecios.mht") Then System.Diagnostics.Process.Start("AyudaCalculaPrecios.mht")
+        If My.Computer.FileSystem.FileExists("AyudaCalculaPrecios.mht") Then System.Diagnostics.Process.Start("xdg-open", "AyudaCalculaPrecios.mht")
     End Sub
 
     Private Function Obtener_DatosUltimaActualizacion() As String
@@ -1091,7 +1091,7 @@ Public Class Calcula
                 doc.Open()
                 ExportarDatosPDF(doc)
                 doc.Close()
-                System.Diagnostics.Process.Start(SC)
+                System.Diagnostics.Process.Start("xdg-open", SC)
             Else
                 Windows.Forms.MessageBox.Show("Faltan Archivos necesarios para generar el documento PDF. Necesita conección a Internet.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
@@ -1242,7 +1242,7 @@ Public Class Calcula
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         Dim link As New LinkLabel.Link
         link.LinkData = Url
-        System.Diagnostics.Process.Start(link.LinkData)
+        System.Diagnostics.Process.Start("xdg-open", link.LinkData)
     End Sub
 
     Private Sub btnActDatos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnActDatos.Click

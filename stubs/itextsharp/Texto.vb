@@ -1,6 +1,7 @@
 ' STAND-IN for iTextSharp (itextsharp.dll), which the package registry does not serve.
 ' Only the members that CalculaPrecio's Calcula.vb calls. It lays out what the caller adds, in
-' order, and hands the drawing on to PdfPig with the DejaVu TrueType fonts of fonts-dejavu-core.
+' order, and hands the drawing on to PdfPig with TrueType fonts: DejaVu (fonts-dejavu-core) and
+' Noto Sans Mono (fonts-noto-mono).
 Imports UglyToad.PdfPig.Core
 Imports UglyToad.PdfPig.Writer
 
@@ -46,10 +47,12 @@ Namespace text
             End Get
         End Property
 
+        'Courier va con NotoSansMono (fonts-noto-mono): PdfPig no puede recortar DejaVuSansMono
         Friend ReadOnly Property Archivo() As String
             Get
-                Dim nombres() As String = {"DejaVuSansMono", "DejaVuSans", "DejaVuSerif"}
-                Return "/usr/share/fonts/truetype/dejavu/" & nombres(Familia) & If((Estilo And BOLD) <> 0, "-Bold", "") & ".ttf"
+                Dim negrita As Boolean = (Estilo And BOLD) <> 0
+                If Familia = FontFamily.COURIER Then Return "/usr/share/fonts/truetype/noto/NotoSansMono-" & If(negrita, "Bold", "Regular") & ".ttf"
+                Return "/usr/share/fonts/truetype/dejavu/" & If(Familia = FontFamily.TIMES_ROMAN, "DejaVuSerif", "DejaVuSans") & If(negrita, "-Bold", "") & ".ttf"
             End Get
         End Property
     End Class
@@ -259,11 +262,15 @@ Namespace text
         End Function
 
         Private Function Medir(ByVal texto As String, ByVal f As Font) As Double
-            Return Pagina.MeasureText(texto, f.Tamanio, New PdfPoint(0, 0), Fuente(f)).Sum(Function(l) l.Width)
+            Return Ancho(Pagina.MeasureText(texto, f.Tamanio, New PdfPoint(0, 0), Fuente(f)))
         End Function
 
         Private Function Escribir(ByVal texto As String, ByVal f As Font, ByVal x As Double, ByVal base As Double) As Double
-            Return Pagina.AddText(texto, f.Tamanio, New PdfPoint(x, base), Fuente(f)).Sum(Function(l) l.Width)
+            Return Ancho(Pagina.AddText(texto, f.Tamanio, New PdfPoint(x, base), Fuente(f)))
+        End Function
+
+        Private Shared Function Ancho(ByVal letras As IReadOnlyList(Of UglyToad.PdfPig.Content.Letter)) As Double
+            Return If(letras.Count = 0, 0, letras.Last().EndBaseLine.X - letras.First().StartBaseLine.X)
         End Function
 
         Public Sub Close()
