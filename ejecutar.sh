@@ -38,7 +38,8 @@ case "${1:-}" in
     exe=CalculaPrecio.exe
     [ "$1" = lanzador ] && exe=Lanzador.exe
     shift
-    construir
+    # Se construye solo si falta: construir vuelve a poner las configuraciones de programa/
+    [ -f programa/Lanzador.exe ] && [ -f stubs/ServicioHabilitacion/bin/ServicioHabilitacion.exe ] || construir
     iniciar_servicio programa
     cd programa
     ventana mono "$exe" "$@" ;;
