@@ -148,11 +148,11 @@ Namespace text
                 If Linea.Count > 0 Then CerrarLinea()
                 Alineacion = parrafo.Alignment
             End If
-            Dim partes() As String = frase.Texto.Replace(vbCrLf, vbCr).Split(CChar(vbCr), CChar(vbLf))
-            For i = 0 To partes.Length - 1
+            Dim lineas() As String = Partes(frase.Texto)
+            For i = 0 To lineas.Length - 1
                 If i > 0 Then CerrarLinea()
                 AltoLinea = Math.Max(AltoLinea, frase.Fuente.Interlineado)
-                For Each palabra In System.Text.RegularExpressions.Regex.Split(partes(i), "(?<= )").Where(Function(p) p <> "")
+                For Each palabra In Palabras(lineas(i)).Where(Function(p) p <> "")
                     Dim ancho = Medir(palabra, frase.Fuente)
                     If Linea.Count > 0 AndAlso AnchoLinea + ancho > AnchoUtil Then CerrarLinea()
                     Linea.Add(New Phrase(palabra, frase.Fuente))
@@ -166,8 +166,8 @@ Namespace text
             Return True
         End Function
 
+        'AltoLinea ya es el mayor interlineado de los trozos de la linea
         Private Sub CerrarLinea()
-            AltoLinea = Math.Max(AltoLinea, Linea.Select(Function(t) t.Fuente.Interlineado).DefaultIfEmpty(0).Max())
             If Y - AltoLinea < Abajo Then NuevaPagina()
             Dim x As Double = Izquierda + If(Alineacion = 1, (AnchoUtil - AnchoLinea) / 2, 0)
             For Each trozo In Linea
@@ -242,9 +242,9 @@ Namespace text
         'Renglones de una frase en el ancho dado: corta en vbCr y entre palabras
         Private Function Partir(ByVal frase As Phrase, ByVal ancho As Double) As List(Of String)
             Dim renglones As New List(Of String)
-            For Each parte In frase.Texto.Replace(vbCrLf, vbCr).Split(CChar(vbCr), CChar(vbLf))
+            For Each parte In Partes(frase.Texto)
                 Dim renglon As String = ""
-                For Each palabra In System.Text.RegularExpressions.Regex.Split(parte, "(?<= )")
+                For Each palabra In Palabras(parte)
                     If renglon <> "" AndAlso Medir(renglon & palabra, frase.Fuente) > ancho Then
                         renglones.Add(renglon)
                         renglon = ""
@@ -254,6 +254,15 @@ Namespace text
                 renglones.Add(renglon)
             Next
             Return renglones
+        End Function
+
+        'Las partes del texto que separan vbCr o vbLf, y las palabras de una parte con su espacio
+        Private Shared Function Partes(ByVal texto As String) As String()
+            Return texto.Replace(vbCrLf, vbCr).Split(CChar(vbCr), CChar(vbLf))
+        End Function
+
+        Private Shared Function Palabras(ByVal parte As String) As String()
+            Return System.Text.RegularExpressions.Regex.Split(parte, "(?<= )")
         End Function
 
         Private Function Fuente(ByVal f As Font) As PdfDocumentBuilder.AddedFont
