@@ -154,7 +154,7 @@ Namespace text
                 AltoLinea = Math.Max(AltoLinea, frase.Fuente.Interlineado)
                 For Each palabra In Palabras(lineas(i)).Where(Function(p) p <> "")
                     Dim ancho = Medir(palabra, frase.Fuente)
-                    If Linea.Count > 0 AndAlso AnchoLinea + ancho > AnchoUtil Then CerrarLinea()
+                    If Linea.Count > 0 AndAlso AnchoLinea + ancho > AnchoUtil Then CerrarLinea() : AltoLinea = frase.Fuente.Interlineado
                     Linea.Add(New Phrase(palabra, frase.Fuente))
                     AnchoLinea += ancho
                 Next
