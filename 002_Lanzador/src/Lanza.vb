@@ -115,6 +115,7 @@ Public Class Lanza
             Shell(argsStr, AppWinStyle.NormalFocus, False)
             Me.Close()
         Catch ex As Exception
+            MsgBox("Llama - " & ex.Message)
         End Try
     End Sub
     Private Sub btnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAceptar.Click
@@ -270,6 +271,7 @@ Public Class Lanza
             Dim Wbr As System.Net.WebRequest = System.Net.WebRequest.Create(Req)
             Dim Response As System.Net.WebResponse
             Response = Wbr.GetResponse
+            Response.Close()
             Return True
         Catch ex As Exception
             Return False
@@ -356,6 +358,7 @@ Public Class Lanza
         End Try
     End Sub
     Private Sub btnTestInternet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTestInternet.Click
+        ConexInternet = ConsultoInternet()
         If ConexInternet Then
             btnTestInternet.Text = "CHEQUEAR ESTADO DE  CONECCIÓN ( OK )"
             btnTestInternet.BackColor = System.Drawing.Color.MediumSeaGreen
@@ -394,14 +397,14 @@ Public Class Lanza
                     Sub1 = Sub1.Substring(Sub1.IndexOf("value=") + 6)
                     If Sub1 <> """" & Url & """" Then
                         'Reemplazo el text
-                        Mensaje = System.Text.RegularExpressions.Regex.Replace(Mensaje, Sub1, """" & Url & """")
+                        Mensaje = Mensaje.Replace(Sub1, """" & Url & """")
                         Modifi = True
                     End If
                 Else
                     Dim Porcion As String = Mensaje.Substring(Mensaje.IndexOf("<add key=""Param6"""))
                     Dim L As Integer = Porcion.IndexOf("/>") + 2
                     Dim Sub1 As String = Mensaje.Substring(Mensaje.IndexOf("<add key=""Param6"""), L)
-                    Mensaje = System.Text.RegularExpressions.Regex.Replace(Mensaje, Sub1, Sub1 & vbCr & "    <add key=""Param7"" value=""" & Url.Trim & """ />")
+                    Mensaje = Mensaje.Replace(Sub1, Sub1 & vbCr & "    <add key=""Param7"" value=""" & Url.Trim & """ />")
                     Modifi = True
                 End If
 
@@ -420,7 +423,7 @@ Public Class Lanza
                         Dim Porcion As String = Mensaje.Substring(Mensaje.IndexOf("<add key=""Param7"""))
                         Dim L As Integer = Porcion.IndexOf("/>") + 2
                         Dim Sub1 As String = Mensaje.Substring(Mensaje.IndexOf("<add key=""Param7"""), L)
-                        Mensaje = System.Text.RegularExpressions.Regex.Replace(Mensaje, Sub1, Sub1 & vbCr & "    <add key=""Nombre"" value=""" & Nombre.Trim & """ />" & vbCr & "    <add key=""Domicilio"" value=""" & Domicilio.Trim & """ />" & vbCr & "    <add key=""Telefono"" value=""" & Telefono.Trim & """ />")
+                        Mensaje = Mensaje.Replace(Sub1, Sub1 & vbCr & "    <add key=""Nombre"" value=""" & Nombre.Trim & """ />" & vbCr & "    <add key=""Domicilio"" value=""" & Domicilio.Trim & """ />" & vbCr & "    <add key=""Telefono"" value=""" & Telefono.Trim & """ />")
                         Modifi = True
 
                         MsgBox("La aplicación demorará un momento en actualizarse. Sea paciente.")
