@@ -6,6 +6,12 @@ Imports NUnit.Framework.Internal
 'como el inicio de registro. Cada prueba copia la carpeta de este programa, que trae los dos.
 Module Principal
     Function Main() As Integer
+        'Con PRUEBAS_INTERNET inicia la calculadora de su carpeta en este proceso, con Internet: aqui
+        'responde www.google.com. Esa calculadora lee como suya la configuracion de Pruebas.exe.
+        If Environment.GetEnvironmentVariable("PRUEBAS_INTERNET") IsNot Nothing Then
+            Net.WebRequest.RegisterPrefix("https://www.google.com", New Internet)
+            Return AppDomain.CurrentDomain.ExecuteAssembly("CalculaPrecio.exe")
+        End If
         Prueba.Programa = AppDomain.CurrentDomain.BaseDirectory
         'El System.Web de Mono toma la configuracion del proceso en la primera llamada al servicio
         '(HttpRuntime): ocurre aqui, una vez, y cada inicio de las pruebas lee la de su programa.
@@ -28,3 +34,24 @@ Module Principal
         Next
     End Sub
 End Module
+
+'www.google.com para la calculadora que inicia Main: responde a todo
+Class Internet
+    Inherits Net.WebRequest
+    Implements Net.IWebRequestCreate
+
+    Public Function Create(ByVal uri As Uri) As Net.WebRequest Implements Net.IWebRequestCreate.Create
+        Return New Internet
+    End Function
+
+    Public Overrides Function GetResponse() As Net.WebResponse
+        Return New Respuesta
+    End Function
+
+    Private Class Respuesta
+        Inherits Net.WebResponse
+
+        Public Overrides Sub Close()
+        End Sub
+    End Class
+End Class

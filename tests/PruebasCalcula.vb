@@ -5,7 +5,7 @@ Public Class PruebasCalcula
         Return CType(Iniciar(New CalculaPrecio.My.MyApplication, "CalculaPrecio.exe"), CalculaPrecio.Calcula)
     End Function
 
-    'La configuracion que deja el inicio de registro: valor hora 1500 y estupefacientes 50
+    'Una instalacion registrada: valor hora 1500 y estupefacientes 50
     Private Sub Registrada()
         Configurar("CalculaPrecio.exe", "Param5", CalculaPrecio.ClassBase.Encriptar("1500"))
         Configurar("CalculaPrecio.exe", "Param6", CalculaPrecio.ClassBase.Encriptar("50"))
@@ -55,6 +55,8 @@ Public Class PruebasCalcula
         Registrada()
         Farmacia()
         IO.File.WriteAllLines("ListaPropia.csv", {Cabecera, "80000/888;Base Propia;Kg;100,00"})
+        'La copia temporal que dejo una carga interrumpida se reemplaza
+        IO.File.WriteAllText("c:\stemp\ListaDePrecios", "")
         Dim ventana = Calcula()
 
         Assert.AreEqual("CalculaPrecio 5.1", ventana.Text)
@@ -63,6 +65,26 @@ Public Class PruebasCalcula
         Assert.AreEqual("1.500,00", ventana.txtValor.Text)
         CollectionAssert.AreEqual({"ÁCIDO SALICÍLICO", "ALCOHOL ETÍLICO 96°", "BASE PROPIA", "ÓXIDO DE ZINC", "VASELINA SÓLIDA"}, Descripciones(ventana.dtgProductos))
         Assert.IsEmpty(Dialogos.Mensajes)
+    End Sub
+
+    <Test>
+    Public Sub Con_Internet_el_inicio_guarda_los_valores_del_servicio()
+        Registrada()
+        Configurar("CalculaPrecio.exe", "Param4", CalculaPrecio.ClassBase.Encriptar("20261201"))
+        'Pruebas.exe inicia la calculadora con Internet (ver Principal) y lee esta configuracion como suya
+        IO.File.Copy("CalculaPrecio.exe.config", "Pruebas.exe.config", True)
+        Dim inicio As New ProcessStartInfo("mono", "Pruebas.exe") With {.UseShellExecute = False}
+        inicio.EnvironmentVariables("PRUEBAS_INTERNET") = "1"
+        Using proceso = Process.Start(inicio)
+            'Cargada la ventana, que al final de Load toma su titulo
+            Dim buscar = Process.Start("xdotool", "search --sync --name ""^CalculaPrecio 5.1$""")
+            If Not buscar.WaitForExit(60000) Then buscar.Kill()
+            proceso.Kill()
+        End Using
+
+        'El servicio manda 1500.00;52.75;20261201
+        Assert.AreEqual("1500", CalculaPrecio.ClassBase.Desencriptar(Leer("Pruebas.exe", "Param5")))
+        Assert.AreEqual("52,75", CalculaPrecio.ClassBase.Desencriptar(Leer("Pruebas.exe", "Param6")))
     End Sub
 
     <Test>
@@ -151,6 +173,11 @@ Public Class PruebasCalcula
 
         CollectionAssert.AreEqual({Cabecera, "80000/888;BASE EMOLIENTE;KG;2500,00", "80001/888;CREMA BASE;Kg;1800,50"}, IO.File.ReadAllLines("ListaPropia.csv"))
         CollectionAssert.Contains(Descripciones(ventana.dtgProductos), "CREMA BASE")
+
+        'El separador del archivo no entra en la descripcion
+        NuevoInsumo(ventana, "GEL; NEUTRO", "900")
+        Assert.AreEqual("80002/888;GEL, NEUTRO;Kg;900,00", IO.File.ReadAllLines("ListaPropia.csv").Last())
+        CollectionAssert.IsSubsetOf({"BASE EMOLIENTE", "CREMA BASE", "GEL, NEUTRO"}, Descripciones(ventana.dtgProductos))
         Assert.IsTrue(ventana.btnNuevo.Visible)
     End Sub
 
@@ -293,7 +320,7 @@ Public Class PruebasCalcula
         Loop
         Assert.IsTrue(proceso.HasExited)
 
-        CollectionAssert.AreEqual({"A1", "5.1", "B2", "20261201", "1500", "50"},
+        CollectionAssert.AreEqual({"A1", "5.1", "B2", "20261201", "1500", "52,75"},
                                   Enumerable.Range(1, 6).Select(Function(i) CalculaPrecio.ClassBase.Desencriptar(Leer("CalculaPrecio.exe", "Param" & i))))
         Assert.AreEqual("1.500,00", Calcula().txtValor.Text)
     End Sub

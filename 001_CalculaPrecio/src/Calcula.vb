@@ -16,7 +16,7 @@ Public Class Calcula
     Dim ConexInternet As Boolean
     Dim Url As String
 
-    Public dvOrigen As DataView
+    Public dvOrigen As DataView = New DataView(TablaGeneral)
 
     Public Function GetTable() As DataTable
         Dim dt As New DataTable
@@ -367,7 +367,7 @@ Public Class Calcula
     Private Sub CargarArchivos()
         Try
             If System.IO.File.Exists("ListaDePrecios") Then
-                System.IO.File.Copy("ListaDePrecios", "c:\stemp\ListaDePrecios")
+                System.IO.File.Copy("ListaDePrecios", "c:\stemp\ListaDePrecios", True)
                 DesencriptarArchivo()
                 CargarTabla(ConstruirDatatable("c:\stemp\ListaDePrecios2", ";"))
                 System.IO.File.Delete("c:\stemp\ListaDePrecios")
@@ -876,6 +876,7 @@ Public Class Calcula
             Dim htmlResult As System.Net.WebResponse
             myRequest = Net.WebRequest.Create(uriToTest)
             htmlResult = myRequest.GetResponse()
+            htmlResult.Close()
             Return True
         Catch
             Return False
@@ -947,10 +948,10 @@ Public Class Calcula
             ParamDatos = Obtener_DatosUltimaActualizacion()
             If ParamDatos.Trim.Length > 0 Then
 
-                Dim VPrecioHora As Decimal = ParamDatos.Substring(0, ParamDatos.IndexOf(";") - 1)
+                Dim VPrecioHora As Decimal = Replace(ParamDatos.Substring(0, ParamDatos.IndexOf(";")), ".", ",")
                 ParamDatos = ParamDatos.Substring(ParamDatos.IndexOf(";") + 1)
 
-                Dim VPrecioEstu As Decimal = ParamDatos.Substring(0, ParamDatos.IndexOf(";") - 1)
+                Dim VPrecioEstu As Decimal = Replace(ParamDatos.Substring(0, ParamDatos.IndexOf(";")), ".", ",")
                 ParamDatos = ParamDatos.Substring(ParamDatos.IndexOf(";") + 1)
 
                 Dim Fecha = ParamDatos
@@ -981,9 +982,10 @@ Public Class Calcula
         Dim flagCabecera As Boolean = False
         Dim linea() As String
         Dim i As Integer
+        Dim sr As System.IO.StreamReader = Nothing
 
         Try
-            Dim sr As System.IO.StreamReader = System.IO.File.OpenText(RutaCompletaArchivo)
+            sr = System.IO.File.OpenText(RutaCompletaArchivo)
             linea = sr.ReadLine().Split(Separador)
 
             For i = 0 To linea.Length - 1
@@ -1003,7 +1005,9 @@ Public Class Calcula
 
             sr.Close()
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             Dim Alerta As String = "ConstruirDatatable - Alert ('Ha ocurrido el siguiente error al importar el archivo: " + ex.Message + "');"
+            MsgBox(Alerta)
             Return New DataTable("Empty")
         End Try
         ConstruirDatatable = dtDatos
@@ -1021,10 +1025,10 @@ Public Class Calcula
             If ConexInternet Then
                 ParamDatos = Obtener_DatosUltimaActualizacion()
                 If ParamDatos.Trim.Length > 0 Then
-                    VPrecioHoraR = Replace(ParamDatos.Substring(0, ParamDatos.IndexOf(";") - 1), ".", ",")
+                    VPrecioHoraR = Replace(ParamDatos.Substring(0, ParamDatos.IndexOf(";")), ".", ",")
                     ParamDatos = ParamDatos.Substring(ParamDatos.IndexOf(";") + 1)
 
-                    VPrecioEstuR = Replace(ParamDatos.Substring(0, ParamDatos.IndexOf(";") - 1), ".", ",")
+                    VPrecioEstuR = Replace(ParamDatos.Substring(0, ParamDatos.IndexOf(";")), ".", ",")
                     ParamDatos = ParamDatos.Substring(ParamDatos.IndexOf(";") + 1)
 
                     FechaArchAPL = ParamDatos
@@ -1040,6 +1044,7 @@ Public Class Calcula
                         If Convert.ToDecimal(VPrecioEstuR) <> Convert.ToDecimal(PrecioEstu) Then
                             appSettings.Settings.Item("Param6").Value = ClassBase.Encriptar(VPrecioEstuR)
                             cPath.Save()
+                            PrecioEstu = VPrecioEstuR
                         End If
                     End If
                 End If
@@ -1326,7 +1331,7 @@ Public Class Calcula
             sr.WriteLine(cadena)
             For i = 0 To TablaPropia.Rows.Count - 1
                 cadena = TablaPropia.Rows(i)(0).ToString.Trim + ";" + _
-                TablaPropia.Rows(i)(1).ToString.Trim + ";" + _
+                TablaPropia.Rows(i)(1).ToString.Trim.Replace(";", ",") + ";" + _
                 TablaPropia.Rows(i)(2).ToString.Trim + ";" + _
                 TablaPropia.Rows(i)(3).ToString.Trim
                 sr.WriteLine(cadena)
