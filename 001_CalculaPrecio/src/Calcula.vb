@@ -63,7 +63,7 @@ Public Class Calcula
                 Me.btnPDF.Visible = False
             End If
 
-            Dim Version As String
+            Dim FechaAct As String
             Dim args As String() = Environment.GetCommandLineArgs
             If args.Length > 1 Then
                 If args.Length > 2 Then
@@ -78,7 +78,7 @@ Public Class Calcula
                 MAC = ClassBase.ObtenerMac()
                 PrecioEstu = EspaciosACero(ClassBase.Desencriptar(ConfigurationManager.AppSettings("Param6").ToString.Trim))
                 PrecioHora = EspaciosACero(ClassBase.Desencriptar(ConfigurationManager.AppSettings("Param5").ToString.Trim))
-                Version = ClassBase.Desencriptar(ConfigurationManager.AppSettings("Param4").ToString.Trim)
+                FechaAct = ClassBase.Desencriptar(ConfigurationManager.AppSettings("Param4").ToString.Trim)
                 Try
                     Url = ConfigurationManager.AppSettings("Param7").ToString.Trim
                     If Not ConfigurationManager.AppSettings("Nombre") = Nothing Then
@@ -384,9 +384,9 @@ Public Class Calcula
     End Sub
 
     Private Sub DesencriptarArchivo()
-        Dim sr As IO.StreamWriter = New IO.StreamWriter("c:\stemp\ListaDePrecios2")
-        sr.WriteLine(ClassBase.Desencriptar(ClassBase.LeerInsumosEncriptado))
-        sr.Close()
+        Dim sw As IO.StreamWriter = New IO.StreamWriter("c:\stemp\ListaDePrecios2")
+        sw.WriteLine(ClassBase.Desencriptar(ClassBase.LeerInsumosEncriptado))
+        sw.Close()
     End Sub
 
     Private Sub CargarDtgProductos()
@@ -712,10 +712,10 @@ Public Class Calcula
 
     Private Sub ActValorTParcial(ByVal Cod As String, ByVal Descr As String, ByVal Prec As Decimal)
         Try
-            For Each ftp As DataRow In TablaParcial.Rows
-                If ftp(0).ToString = Cod Then
-                    ftp(1) = Descr
-                    ftp(5) = Prec / 1000
+            For Each fila As DataRow In TablaParcial.Rows
+                If fila(0).ToString = Cod Then
+                    fila(1) = Descr
+                    fila(5) = Prec / 1000
                     Exit For
                 End If
             Next
@@ -1019,8 +1019,8 @@ Public Class Calcula
             Dim VPrecioHoraR, VPrecioEstuR As Decimal
             Dim FechaArchAPL As String
 
-            Dim cPath As System.Configuration.Configuration = ConfigurationManager.OpenExeConfiguration(Application.ExecutablePath)
-            Dim appSettings As AppSettingsSection = cPath.AppSettings
+            Dim appConfig As System.Configuration.Configuration = ConfigurationManager.OpenExeConfiguration(Application.ExecutablePath)
+            Dim appSettings As AppSettingsSection = appConfig.AppSettings
 
             If ConexInternet Then
                 ParamDatos = Obtener_DatosUltimaActualizacion()
@@ -1035,22 +1035,22 @@ Public Class Calcula
                     Dim Fa As String = ClassBase.Desencriptar(ConfigurationManager.AppSettings("Param4").ToString)
                     If Fa.Trim >= FechaArchAPL.Trim Then
                         appSettings.Settings.Item("Param4").Value = ClassBase.Encriptar(FechaHoy)
-                        cPath.Save()
+                        appConfig.Save()
                         If Convert.ToDecimal(VPrecioHoraR) <> Convert.ToDecimal(PrecioHora) Then
                             appSettings.Settings.Item("Param5").Value = ClassBase.Encriptar(VPrecioHoraR)
-                            cPath.Save()
+                            appConfig.Save()
                             PrecioHora = VPrecioHoraR
                         End If
                         If Convert.ToDecimal(VPrecioEstuR) <> Convert.ToDecimal(PrecioEstu) Then
                             appSettings.Settings.Item("Param6").Value = ClassBase.Encriptar(VPrecioEstuR)
-                            cPath.Save()
+                            appConfig.Save()
                             PrecioEstu = VPrecioEstuR
                         End If
                     End If
                 End If
                 If VersionApp <> ClassBase.Desencriptar(ConfigurationManager.AppSettings("Param2").ToString) Then
                     appSettings.Settings.Item("Param2").Value = ClassBase.Encriptar(VersionApp)
-                    cPath.Save()
+                    appConfig.Save()
                 End If
             End If
         Catch ex As Exception
@@ -1251,7 +1251,7 @@ Public Class Calcula
     End Sub
 
     Private Sub btnActDatos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnActDatos.Click
-        Dim tErr As Boolean = False
+        Dim Modificado As Boolean = False
         Dim cadenart As String
         Dim VR, VR1 As String
         Dim lg As Integer
@@ -1311,13 +1311,13 @@ Public Class Calcula
                     cadenart = cadenart.Replace(VR, VR1)
                 End If
 
-                tErr = True
+                Modificado = True
             End If
         End If
-        If tErr Then
-            Dim sr1 As IO.StreamWriter = New IO.StreamWriter("CalculaPrecio.exe.config")
-            sr1.Write(cadenart)
-            sr1.Close()
+        If Modificado Then
+            Dim sw As IO.StreamWriter = New IO.StreamWriter("CalculaPrecio.exe.config")
+            sw.Write(cadenart)
+            sw.Close()
         End If
     End Sub 'ActDatosFarmacia
 
@@ -1325,18 +1325,18 @@ Public Class Calcula
         If System.IO.File.Exists("ListaPropia.csv") Then System.IO.File.Delete("ListaPropia.csv")
 
         If TablaPropia.Rows.Count > 0 Then
-            Dim sr As IO.StreamWriter = New IO.StreamWriter("ListaPropia.csv")
+            Dim sw As IO.StreamWriter = New IO.StreamWriter("ListaPropia.csv")
             Dim cadena As String = ""
             cadena = "Cod;Descripcion;UM;Precio;"
-            sr.WriteLine(cadena)
+            sw.WriteLine(cadena)
             For i = 0 To TablaPropia.Rows.Count - 1
                 cadena = TablaPropia.Rows(i)(0).ToString.Trim + ";" + _
                 TablaPropia.Rows(i)(1).ToString.Trim.Replace(";", ",") + ";" + _
                 TablaPropia.Rows(i)(2).ToString.Trim + ";" + _
                 TablaPropia.Rows(i)(3).ToString.Trim
-                sr.WriteLine(cadena)
+                sw.WriteLine(cadena)
             Next
-            sr.Close()
+            sw.Close()
         End If
     End Function
 

@@ -15,7 +15,7 @@ Public Class Lanza
             '--------------------Determino si hay Coneccion------------------------'
             ConexInternet = ConsultoInternet()
             If ConexInternet Then
-                If Not ConsltoCambio() Then
+                If Not ConsultoCambio() Then
                     DescargarActualizacionEspecial()
                 End If
             End If
@@ -30,7 +30,7 @@ Public Class Lanza
                 EstadoObjetos(False)
             End If
             '------------------------------------'
-            ReeplazaPublicidad()
+            ReemplazaPublicidad()
 
             '------------------------------------'
             Dim Identificador As String = ConfigurationManager.AppSettings("Param3").ToString
@@ -82,7 +82,7 @@ Public Class Lanza
         End Try
     End Sub
 
-    Private Function ConsltoCambio() As Boolean
+    Private Function ConsultoCambio() As Boolean
         Dim SetActualizacion As Boolean = False
         Dim objReader As New System.IO.StreamReader("CalculaPrecio.exe.config")
         Try
@@ -380,16 +380,16 @@ Public Class Lanza
         Dim Servicio As New org.dyndns.habilitacionservicios.Service1
         Return Servicio.BajarBanner_CalculaPrecio()
     End Function
-    Private Sub ReeplazaPublicidad()
+    Private Sub ReemplazaPublicidad()
         Try
             Dim Url As String = BajarURLBanner.Trim
             Dim Modifi As Boolean = False
             If Url.Length > 0 Then
                 'LEO EL ARCHIVO CalculaPrecio.exe.config y SI CORRESPODE CAMBIO POR LO DESCARGADO
                 'BAJO EL ARCHIVO PARA EL BANNER
-                Dim fale As New System.IO.StreamReader("CalculaPrecio.exe.config")
-                Dim Mensaje As String = fale.ReadToEnd
-                fale.Close()
+                Dim objReader As New System.IO.StreamReader("CalculaPrecio.exe.config")
+                Dim Mensaje As String = objReader.ReadToEnd
+                objReader.Close()
                 If Mensaje.IndexOf("Param7") > 0 Then
                     Dim Porcion As String = Mensaje.Substring(Mensaje.IndexOf("<add key=""Param7"""))
                     Dim L As Integer = Porcion.IndexOf("/>")
