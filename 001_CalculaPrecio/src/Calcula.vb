@@ -631,8 +631,7 @@ Public Class Calcula
     Private Function Ceros(ByVal numero As Integer) As String
         Try
             Dim recCeros = "80000"
-            Dim result = recCeros.Substring(0, 5 - numero.ToString.Trim.Length) + CStr(numero).Trim + "/888"
-            Ceros = result
+            Ceros = recCeros.Substring(0, 5 - numero.ToString.Trim.Length) + CStr(numero).Trim + "/888"
         Catch ex As Exception
             Ceros = "0"
         End Try
@@ -796,7 +795,7 @@ Public Class Calcula
     Private Sub BorrarIncorporado(ByVal Codigo As String)
         Try
             For Each rf As DataRow In TablaParcial.Rows
-                If rf(0) = Codigo.ToString Then
+                If rf(0) = Codigo Then
                     rf.Delete()
                     Exit For
                 End If
@@ -933,9 +932,7 @@ Public Class Calcula
     Private Function Obtener_DatosUltimaActualizacion() As String
         Try
             Dim servicio As New org.dyndns.habilitacionservicios.Service1
-            Dim Datos As String
-            Datos = servicio.Obtener_DatosUltimaActualizacion_CalculaPrecio()
-            Obtener_DatosUltimaActualizacion = Datos
+            Obtener_DatosUltimaActualizacion = servicio.Obtener_DatosUltimaActualizacion_CalculaPrecio()
         Catch ex As Exception
             Obtener_DatosUltimaActualizacion = ""
         End Try
@@ -960,10 +957,10 @@ Public Class Calcula
                 If Fe.Trim <= Fecha.Trim Then
                     bajo = True
                 Else
-                    If Convert.ToDecimal(VPrecioHora) <> Convert.ToDecimal(PrecioHora) Then
+                    If VPrecioHora <> PrecioHora Then
                         bajo = True
                     Else
-                        If Convert.ToDecimal(VPrecioEstu) <> Convert.ToDecimal(PrecioEstu) Then bajo = True
+                        If VPrecioEstu <> PrecioEstu Then bajo = True
                     End If
 
                 End If
@@ -979,7 +976,6 @@ Public Class Calcula
     Private Function ConstruirDatatable(ByVal RutaCompletaArchivo As String, ByVal Separador As Char) As DataTable
         Dim dtDatos As New DataTable("MyTable") 'Establecemos el nombre de la tabla
         Dim datRow As DataRow
-        Dim flagCabecera As Boolean = False
         Dim linea() As String
         Dim i As Integer
         Dim sr As System.IO.StreamReader = Nothing
@@ -989,7 +985,7 @@ Public Class Calcula
             linea = sr.ReadLine().Split(Separador)
 
             For i = 0 To linea.Length - 1
-                dtDatos.Columns.Add(New DataColumn(linea(i).ToString)) 'Añadimos las columnas
+                dtDatos.Columns.Add(New DataColumn(linea(i))) 'Añadimos las columnas
             Next
 
             While Not (sr.Peek() = -1)
@@ -997,7 +993,7 @@ Public Class Calcula
                 datRow = dtDatos.NewRow 'Añadimos una nueva Fila
 
                 For i = 0 To linea.Length - 1
-                    datRow(i) = linea(i).ToString 'Añadimos los datos
+                    datRow(i) = linea(i) 'Añadimos los datos
                 Next
 
                 dtDatos.Rows.Add(datRow)
@@ -1036,12 +1032,12 @@ Public Class Calcula
                     If Fa.Trim >= FechaArchAPL.Trim Then
                         appSettings.Settings.Item("Param4").Value = ClassBase.Encriptar(FechaHoy)
                         appConfig.Save()
-                        If Convert.ToDecimal(VPrecioHoraR) <> Convert.ToDecimal(PrecioHora) Then
+                        If VPrecioHoraR <> PrecioHora Then
                             appSettings.Settings.Item("Param5").Value = ClassBase.Encriptar(VPrecioHoraR)
                             appConfig.Save()
                             PrecioHora = VPrecioHoraR
                         End If
-                        If Convert.ToDecimal(VPrecioEstuR) <> Convert.ToDecimal(PrecioEstu) Then
+                        If VPrecioEstuR <> PrecioEstu Then
                             appSettings.Settings.Item("Param6").Value = ClassBase.Encriptar(VPrecioEstuR)
                             appConfig.Save()
                             PrecioEstu = VPrecioEstuR
@@ -1128,7 +1124,7 @@ Public Class Calcula
     Private Function GetColumnasSize(ByVal dg As DataGridView) As Single()
         Dim values(dg.ColumnCount - 1) As Single
         For i = 0 To dg.ColumnCount - 1
-            values(i) = CSng(dg.Columns(i).Width)
+            values(i) = dg.Columns(i).Width
         Next
         Return values
     End Function
@@ -1245,9 +1241,7 @@ Public Class Calcula
     End Sub
 
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
-        Dim link As New LinkLabel.Link
-        link.LinkData = Url
-        System.Diagnostics.Process.Start("xdg-open", link.LinkData)
+        System.Diagnostics.Process.Start("xdg-open", Url)
     End Sub
 
     Private Sub btnActDatos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnActDatos.Click
@@ -1344,7 +1338,6 @@ Public Class Calcula
 
         Dim dtDatos As New DataTable("MyTable") 'Establecemos el nombre de la tabla
         Dim datRow As DataRow
-        Dim flagCabecera As Boolean = False
         Dim linea() As String
         Dim i As Integer
 
@@ -1353,7 +1346,7 @@ Public Class Calcula
             linea = sr.ReadLine().Split(";")
 
             For i = 0 To linea.Length - 1
-                dtDatos.Columns.Add(New DataColumn(linea(i).ToString)) 'Añadimos las columnas
+                dtDatos.Columns.Add(New DataColumn(linea(i))) 'Añadimos las columnas
             Next
 
             While Not (sr.Peek() = -1)
@@ -1361,7 +1354,7 @@ Public Class Calcula
                 datRow = dtDatos.NewRow 'Añadimos una nueva Fila
 
                 For i = 0 To linea.Length - 1
-                    datRow(i) = linea(i).ToString 'Añadimos los datos
+                    datRow(i) = linea(i) 'Añadimos los datos
                 Next
 
                 dtDatos.Rows.Add(datRow)
