@@ -1146,34 +1146,34 @@ Public Class Calcula
         Dim fuentenueva As New iTextSharp.text.Font(iTextSharp.text.Font.FontFamily.TIMES_ROMAN, TamanioLetra, iTextSharp.text.Font.NORMAL)
 
         Dim n1 As New iTextSharp.text.Paragraph("      ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.HELVETICA, TamanioLetra, iTextSharp.text.Font.NORMAL))
-        Dim a As New iTextSharp.text.Paragraph("CALCULAPRECIO", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, 20, 1))
+        Dim a As New iTextSharp.text.Paragraph("CALCULAPRECIO", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, 20, iTextSharp.text.Font.BOLD))
         a.Alignment = 1
 
-        Dim f As New iTextSharp.text.Paragraph(Now.Day.ToString + "/" + Now.Month.ToString + "/" + Now.Year.ToString, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.HELVETICA, TamanioLetra2, 1))
+        Dim f As New iTextSharp.text.Paragraph(Now.Day.ToString + "/" + Now.Month.ToString + "/" + Now.Year.ToString, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.HELVETICA, TamanioLetra2, iTextSharp.text.Font.BOLD))
         f.Alignment = 1
 
-        Dim pto1 As New iTextSharp.text.Phrase("Fórmula Cuali-Cuantitativa ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra2, 0))
+        Dim pto1 As New iTextSharp.text.Phrase("Fórmula Cuali-Cuantitativa ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra2, iTextSharp.text.Font.NORMAL))
 
-        Dim rotulo1 As New iTextSharp.text.Phrase(vbCr + "Farmacia: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, 0))
-        Dim dato1 As New iTextSharp.text.Phrase(Farmacia.Trim() + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, tamanio3, 1))
+        Dim rotulo1 As New iTextSharp.text.Phrase(vbCr + "Farmacia: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, iTextSharp.text.Font.NORMAL))
+        Dim dato1 As New iTextSharp.text.Phrase(Farmacia.Trim() + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, tamanio3, iTextSharp.text.Font.BOLD))
 
-        Dim rotulo2 As New iTextSharp.text.Phrase("Domicilio: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, 0))
-        Dim dato2 As New iTextSharp.text.Phrase(Domicilio.Trim() + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, 1))
+        Dim rotulo2 As New iTextSharp.text.Phrase("Domicilio: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, iTextSharp.text.Font.NORMAL))
+        Dim dato2 As New iTextSharp.text.Phrase(Domicilio.Trim() + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, iTextSharp.text.Font.BOLD))
 
-        Dim rotulo3 As New iTextSharp.text.Phrase("Teléfono: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, 0))
-        Dim dato3 As New iTextSharp.text.Phrase(Telefono.Trim() + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, 1))
+        Dim rotulo3 As New iTextSharp.text.Phrase("Teléfono: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, iTextSharp.text.Font.NORMAL))
+        Dim dato3 As New iTextSharp.text.Phrase(Telefono.Trim() + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, iTextSharp.text.Font.BOLD))
 
-        Dim rotulo4 As New iTextSharp.text.Phrase("Cantidad Total: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, 0))
-        Dim dato4 As New iTextSharp.text.Phrase(txtCantElab.Text, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, 1))
+        Dim rotulo4 As New iTextSharp.text.Phrase("Cantidad Total: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, iTextSharp.text.Font.NORMAL))
+        Dim dato4 As New iTextSharp.text.Phrase(txtCantElab.Text, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, iTextSharp.text.Font.BOLD))
 
-        Dim rotulo5 As New iTextSharp.text.Phrase("              Precio de Venta Total: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, 0))
-        Dim dato5 As New iTextSharp.text.Phrase(lblTotGral.Text + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, 1))
+        Dim rotulo5 As New iTextSharp.text.Phrase("              Precio de Venta Total: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, iTextSharp.text.Font.NORMAL))
+        Dim dato5 As New iTextSharp.text.Phrase(lblTotGral.Text + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, iTextSharp.text.Font.BOLD))
 
-        Dim rotulo6 As New iTextSharp.text.Phrase("              Precio de Venta Unitario: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, 0))
-        Dim dato6 As New iTextSharp.text.Phrase(lblPrecioUnitario.Text + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, 1))
+        Dim rotulo6 As New iTextSharp.text.Phrase("              Precio de Venta Unitario: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, iTextSharp.text.Font.NORMAL))
+        Dim dato6 As New iTextSharp.text.Phrase(lblPrecioUnitario.Text + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, iTextSharp.text.Font.BOLD))
 
-        Dim rotulo7 As New iTextSharp.text.Phrase("Forma Farmacéutica: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, 0))
-        Dim dato7 As New iTextSharp.text.Phrase(cmbFormFar.Text + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, 1))
+        Dim rotulo7 As New iTextSharp.text.Phrase("Forma Farmacéutica: ", iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.COURIER, TamanioLetra, iTextSharp.text.Font.NORMAL))
+        Dim dato7 As New iTextSharp.text.Phrase(cmbFormFar.Text + vbCr, iTextSharp.text.FontFactory.GetFont(iTextSharp.text.FontFactory.TIMES_ROMAN, TamanioLetra2, iTextSharp.text.Font.BOLD))
 
         Dim pdfTable2 As iTextSharp.text.pdf.PdfPTable = New iTextSharp.text.pdf.PdfPTable(dtgIncorporados.ColumnCount - 1)
         pdfTable2.DefaultCell.Padding = 3

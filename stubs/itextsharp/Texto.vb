@@ -28,7 +28,7 @@ Namespace text
         End Enum
 
         Public Const NORMAL As Integer = 0
-        Friend Const BOLD As Integer = 1
+        Public Const BOLD As Integer = 1
 
         Friend ReadOnly Familia As FontFamily
         Friend ReadOnly Tamanio As Single
