@@ -430,7 +430,7 @@ Public Class Calcula
         End Try
     End Sub
 
-    Private Sub CargarTabla2(ByVal DTabla As DataTable)
+    Private Sub CargarTablaPropia(ByVal DTabla As DataTable)
         Try
             TablaPropia.Clear()
             Dim i As Integer
@@ -1362,7 +1362,7 @@ Public Class Calcula
 
             sr.Close()
             If dtDatos.Rows(0)(0).ToString <> "" Then
-                CargarTabla2(dtDatos)
+                CargarTablaPropia(dtDatos)
             End If
 
         Catch ex As Exception
